@@ -1,0 +1,125 @@
+Imports System.Configuration
+Imports System.Data.SqlClient
+
+''' <summary>
+''' All calls share one connection, so the caller must call Open before the scalar and non-query
+''' methods and Close afterwards.
+''' </summary>
+Public Class Data2
+    Private connectionString As String
+    Private dbConnection As System.Data.SqlClient.SqlConnection
+    Public Sub New()
+        ' A missing "ISAStatsConnectionString" entry in the application config throws here, at
+        ' construction.
+        connectionString = ConfigurationManager.ConnectionStrings("ISAStatsConnectionString").ConnectionString
+        dbConnection = New SqlConnection(connectionString)
+    End Sub
+
+    Public Sub Open()
+        dbConnection.Open()
+    End Sub
+
+    Public Sub Close()
+        dbConnection.Close()
+    End Sub
+
+    'read query
+    Public Function Query(ByVal QueryString As String) As DataSet
+        Dim Result As DataSet = New DataSet
+        Dim selectCommand As SqlCommand = New SqlCommand
+        selectCommand.CommandText = QueryString
+        selectCommand.Connection = dbConnection
+        Dim adapter As SqlDataAdapter = New SqlDataAdapter
+        adapter.SelectCommand = selectCommand
+        ' Fill leaves the shared connection in the state it found it, so Query works whether
+        ' or not Open was called.
+        adapter.Fill(Result)
+        Return Result
+    End Function
+
+    Public Function Query(ByVal QueryString As String, ByVal dbParam As Hashtable) As DataSet
+        Dim Result As DataSet = New DataSet
+        Dim selectCommand As SqlCommand = New SqlCommand
+        selectCommand.CommandText = QueryString
+        selectCommand.Connection = dbConnection
+        selectCommand.CommandType = CommandType.Text
+        Dim l As IDictionaryEnumerator
+        l = dbParam.GetEnumerator
+        While l.MoveNext
+            ' Keys are parameter names and must match placeholders in QueryString.
+            selectCommand.Parameters.Add(l.Key, l.Value)
+        End While
+        Dim adapter As SqlDataAdapter = New SqlDataAdapter
+        adapter.SelectCommand = selectCommand
+        adapter.Fill(Result)
+        Return Result
+    End Function
+
+    Public Function QueryScalar(ByVal QueryString As String) As Object
+        Dim selectCommand As SqlCommand = New SqlCommand
+        selectCommand.CommandText = QueryString
+        selectCommand.Connection = dbConnection
+        Dim Result As Object = Nothing
+        ' Any failure, a closed connection included, returns Nothing, the same as a query with
+        ' no rows.
+        Try
+            Result = selectCommand.ExecuteScalar()
+        Catch
+        End Try
+        Return Result
+    End Function
+
+    ' Read Query Scalar
+    Public Function QueryScalar(ByVal QueryString As String, ByVal dbParam As Hashtable) As Object
+        Dim selectCommand As SqlCommand = New SqlCommand
+        selectCommand.CommandText = QueryString
+        selectCommand.Connection = dbConnection
+        selectCommand.CommandType = CommandType.Text
+        Dim l As IDictionaryEnumerator
+        l = dbParam.GetEnumerator
+        While l.MoveNext
+            selectCommand.Parameters.Add(l.Key, l.Value)
+        End While
+        Dim Result As Object = Nothing
+        ' As above: errors and empty results both come back as Nothing.
+        Try
+            Result = selectCommand.ExecuteScalar()
+        Catch
+        End Try
+        Return Result
+    End Function
+
+    ' Non Query Action
+    Public Function NonQuery(ByVal queryString As String) As Integer
+        Dim result As Integer = 0
+        Dim updateCommand As SqlCommand = New SqlCommand
+        updateCommand.CommandText = queryString
+        updateCommand.Connection = dbConnection
+        ' Any failure returns 0, the same as a statement that changed no rows.
+        Try
+            result = updateCommand.ExecuteNonQuery()
+        Catch
+        End Try
+        Return result
+    End Function
+
+    ' Non Query Action
+    Public Function NonQuery(ByVal queryString As String, ByVal dbParam As Hashtable) As Integer
+        Dim result As Integer = 0
+        Dim updateCommand As SqlCommand = New SqlCommand
+        updateCommand.CommandText = queryString
+        updateCommand.Connection = dbConnection
+        updateCommand.CommandType = CommandType.Text
+        Dim l As IDictionaryEnumerator
+        l = dbParam.GetEnumerator
+        While l.MoveNext
+            updateCommand.Parameters.Add(l.Key, l.Value)
+        End While
+        ' As above: a failure returns 0, so it cannot be told from zero rows affected.
+        Try
+            result = updateCommand.ExecuteNonQuery()
+        Catch
+        End Try
+        Return result
+    End Function
+End Class

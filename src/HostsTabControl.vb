@@ -1,0 +1,81 @@
+Public Class HostsTabControl
+    Public Property UsersLike() As String
+        Get
+            Return txtUsersLike.Text
+        End Get
+        Set(ByVal value As String)
+            txtUsersLike.Text = value
+        End Set
+    End Property
+    Public Property HostsLike() As String
+        Get
+            Return txtHostLike.Text
+        End Get
+        Set(ByVal value As String)
+            txtHostLike.Text = value
+        End Set
+    End Property
+    Public Property UsersTop() As Integer
+        Get
+            Return numUsersTop.Value
+        End Get
+        Set(ByVal value As Integer)
+            ' The designer range is 0 to 1000; a value outside it throws.
+            numUsersTop.Value = value
+        End Set
+    End Property
+    Public Property HostsTop() As Integer
+        Get
+            Return numHostsTop.Value
+        End Get
+        Set(ByVal value As Integer)
+            numHostsTop.Value = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Index into Host, Sent, Recieved, All; -1 until the user picks one, since none is
+    ''' preselected.
+    ''' </summary>
+    Public Property HostsField() As Integer
+        Get
+            Return cmbHostsField.SelectedIndex
+        End Get
+        Set(ByVal value As Integer)
+            cmbHostsField.SelectedIndex = value
+        End Set
+    End Property
+    Public Property UsersField() As Integer
+        Get
+            Return cmbUsersField.SelectedIndex
+        End Get
+        Set(ByVal value As Integer)
+            cmbUsersField.SelectedIndex = value
+        End Set
+    End Property
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' The users list belongs to the previously chosen host, so it is cleared before hosts are
+        ' listed again.
+        UsersStatsListControl2.ClearView()
+        SitesStatsListControl1.View( _
+            Converting.FromDate(DateTimePicker1.Value), Converting.ToDate(DateTimePicker2.Value), _
+            txtHostLike.Text, numHostsTop.Value, cmbHostsField.SelectedIndex)
+    End Sub
+
+    ''' <summary>
+    ''' Dates and filters are read again when a host is chosen, so changing them after Generate
+    ''' makes the users list disagree with the hosts shown.
+    ''' </summary>
+    Private Sub SitesStatsListControl1_Selected(ByVal SiteName As String) Handles SitesStatsListControl1.Selected
+        UsersStatsListControl2.View( _
+            Converting.FromDate(DateTimePicker1.Value), Converting.ToDate(DateTimePicker2.Value), _
+            SiteName, txtUsersLike.Text, numUsersTop.Value, cmbUsersField.SelectedIndex)
+    End Sub
+
+    Private Sub SitesTabControl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Start defaults to midnight on the first of the current month; the end picker keeps its
+        ' default.
+        DateTimePicker1.Value = New DateTime(Now.Year, Now.Month, 1, 0, 0, 0)
+    End Sub
+End Class
