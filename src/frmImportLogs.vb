@@ -26,7 +26,7 @@ Public Class frmImportLogs
   End Sub
 
   Private Sub frmImportLogs_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Dim s As New Stats("")
+    Dim s As New Stats2("")
     Dim DbList As New List(Of String)
     DbList = s.Databases()
     ' Sorting by name puts databases that share a prefix in date order.
@@ -173,7 +173,7 @@ Public Class frmImportLogs
               da2.NonQuery("UPDATE Stats SET BytesRcvd=@BytesRcvd, BytesSent=@BytesSent, LogNumber=@LogNumber WHERE LogDate=@LogDate AND ClientId=@ClientId AND SiteId=@SiteId", pl)
             End If
           Else
-            da2.NonQuery("INSERT INTO Stats (LogDate, ClientId, SiteId, BytesRcvd, BytesSent) VALUES (@LogDate, @ClientId, @SiteId, @BytesRcvd, @BytesSent)", pl)
+            da2.NonQuery("INSERT INTO Stats (LogDate, ClientId, SiteId, BytesRcvd, BytesSent, LogNumber) VALUES (@LogDate, @ClientId, @SiteId, @BytesRcvd, @BytesSent, @LogNumber)", pl)
           End If
         End If
         Me.ProgressBar2.Value = i

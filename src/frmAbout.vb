@@ -1,0 +1,6 @@
+Public Class frmAbout
+    Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        lblTitle.Text = My.Application.Info.Title
+        lblVersion.Text = "Version " & My.Application.Info.Version.ToString
+    End Sub
+End Class

@@ -1,0 +1,14 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class StartTests
+    <Fact>
+    Public Sub MainWindowOpensWithUsersHostsAndMonitorTabs()
+        Using f As New frmMain
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal(New String() {"Users", "Hosts", "Monitor"}, f.TabControl1.TabPages.Cast(Of TabPage).Select(Function(t) t.Text).ToArray)
+            Assert.Equal(New String() {"File", "Reports", "Tools", "Help"}, f.MenuStrip1.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray)
+            Assert.Equal(3, f.SitesTabControl1.SitesStatsListControl1.ImageList1.Images.Count)
+        End Using
+    End Sub
+End Class
