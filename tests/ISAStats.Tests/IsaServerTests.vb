@@ -20,21 +20,25 @@ Public Class IsaServerTests
             f.Show()
             f.TabControl1.SelectedIndex = 2
             Dim m As MonitorControl = f.MonitorControl1
-            m.UsersContains = "%alice"
-            m.HostsContains = "a.%"
-            m.MaxLines = 2
-            m.Button1.PerformClick()
-            Assert.False(m.Button1.Enabled)
-            Assert.True(Pump(Function() m.ListView1.Items.Count = 2 AndAlso m.ListView1.Items(1).SubItems(3).Text.EndsWith("/4")))
-            ' A request appended while the monitor runs shows up and pushes out the oldest row.
-            File.AppendAllText(Path.Combine(array, "WebProxyLog.txt"), LogLine("DOM\ALICE", "a.example", "http://a.example/5"))
-            Assert.True(Pump(Function() m.ListView1.Items(1).SubItems(3).Text.EndsWith("/5")))
-            Assert.Equal({"http://a.example/4", "http://a.example/5"}, m.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).ToArray)
-            Assert.Equal("dom\alice", m.ListView1.Items(1).SubItems(1).Text)
-            Assert.Equal("2.50 K".Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator), m.ListView1.Items(1).SubItems(6).Text)
-            m.Button2.PerformClick()
-            Assert.True(m.bStop)
-            Assert.True(m.Button1.Enabled)
+            Try
+                m.UsersContains = "%alice"
+                m.HostsContains = "a.%"
+                m.MaxLines = 2
+                m.Button1.PerformClick()
+                Assert.False(m.Button1.Enabled)
+                Assert.True(Pump(Function() m.ListView1.Items.Count = 2 AndAlso m.ListView1.Items(1).SubItems(3).Text.EndsWith("/4")))
+                ' A request appended while the monitor runs shows up and pushes out the oldest row.
+                File.AppendAllText(Path.Combine(array, "WebProxyLog.txt"), LogLine("DOM\ALICE", "a.example", "http://a.example/5"))
+                Assert.True(Pump(Function() m.ListView1.Items(1).SubItems(3).Text.EndsWith("/5")))
+                Assert.Equal({"http://a.example/4", "http://a.example/5"}, m.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).ToArray)
+                Assert.Equal("dom\alice", m.ListView1.Items(1).SubItems(1).Text)
+                Assert.Equal("2.50 K".Replace(".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator), m.ListView1.Items(1).SubItems(6).Text)
+                m.Button2.PerformClick()
+                Assert.True(m.bStop)
+                Assert.True(m.Button1.Enabled)
+            Finally
+                f.Close()
+            End Try
         End Using
     End Sub
 
@@ -47,20 +51,25 @@ Public Class IsaServerTests
             f.Show()
             f.TabControl1.SelectedIndex = 2
             Dim m As MonitorControl = f.MonitorControl1
-            m.UsersContains = ""
-            m.HostsContains = ""
-            m.Button1.PerformClick()
-            Assert.True(Pump(Function() m.ListView1.Items.Count = 1))
-            m.ListView1.Items(0).Selected = True
-            m.AddUserToParametersToolStripMenuItem.PerformClick()
-            Assert.Equal("carol", m.UsersContains)
-            Assert.True(Pump(Function() Not m.bStop))
-            OnDialog("frmBlockDomain", Sub(d) CType(d, frmBlockDomain).btnOK.PerformClick())
-            m.btnLock.PerformClick()
-            Assert.Equal({"c.example"}, File.ReadAllLines(Path.Combine(array, "DomainNameSets", "Blocked Domains.txt")))
-            ' The monitor was running before the dialog, so it runs again after it.
-            Assert.True(Pump(Function() Not m.bStop))
-            m.Button2.PerformClick()
+            Try
+                m.UsersContains = ""
+                m.HostsContains = ""
+                m.MaxLines = 10
+                m.Button1.PerformClick()
+                Assert.True(Pump(Function() m.ListView1.Items.Count = 1))
+                m.ListView1.Items(0).Selected = True
+                m.AddUserToParametersToolStripMenuItem.PerformClick()
+                Assert.Equal("carol", m.UsersContains)
+                Assert.True(Pump(Function() Not m.bStop))
+                OnDialog("frmBlockDomain", Sub(d) CType(d, frmBlockDomain).btnOK.PerformClick())
+                m.btnLock.PerformClick()
+                Assert.Equal({"c.example"}, File.ReadAllLines(Path.Combine(array, "DomainNameSets", "Blocked Domains.txt")))
+                ' The monitor was running before the dialog, so it runs again after it.
+                Assert.True(Pump(Function() Not m.bStop))
+                m.Button2.PerformClick()
+            Finally
+                f.Close()
+            End Try
         End Using
     End Sub
 

@@ -42,7 +42,12 @@ Module TestSupport
         Return folder
     End Function
 
+    ''' <summary>
+    ''' Saves the ISA Server name through Options unless it is that name already, so that on a first
+    ''' run the settings key is not made before frmMain has saved its settings.
+    ''' </summary>
     Sub SetISAServer(ByVal name As String)
+        If New Options().Read().ISAServer = name Then Exit Sub
         Dim opts As Options.Opts
         opts.ISAServer = name
         Call New Options().Save(opts)
