@@ -42,6 +42,9 @@ Public Class frmMain
                     Environment.Exit(0)
                     Application.Exit()
                 Case "/install"
+                    ' The install form saves its connection string with the other settings, so they
+                    ' are read, or written for the first time, before it opens.
+                    ReadProps()
                     Dim f As New frmInstallDatabase
                     f.ShowDialog()
                     Environment.Exit(0)
