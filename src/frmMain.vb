@@ -71,9 +71,10 @@ Public Class frmMain
 
     Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         '
-        ' exit form
+        ' exit form: closing the main form ends the program; under Mono, Application.Exit would
+        ' close it without FormClosed, so neither the monitor would stop nor the settings be saved
         '
-        Application.Exit()
+        Me.Close()
     End Sub
 
     Private Sub mnuImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuImport.Click
