@@ -51,9 +51,6 @@ Public Class frmMain
                     Application.Exit()
             End Select
         End If
-        ' Mono sizes an auto-sized tool strip panel to a single row, which would hide the toolbar
-        ' under the menu; fixed, the panel takes the height of both rows.
-        ToolStripContainer1.TopToolStripPanel.AutoSize = False
         ReadProps()
         StatusReport()
         Dim opt As New Options
