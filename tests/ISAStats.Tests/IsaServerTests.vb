@@ -27,7 +27,9 @@ Public Class IsaServerTests
                 m.Button1.PerformClick()
                 Assert.False(m.Button1.Enabled)
                 Assert.True(Pump(Function() m.ListView1.Items.Count = 2 AndAlso m.ListView1.Items(1).SubItems(3).Text.EndsWith("/4")))
-                ' A request appended while the monitor runs shows up and pushes out the oldest row.
+                ' A request appended while the monitor runs, after it has waited idle a while, shows up
+                ' and pushes out the oldest row.
+                Pump(Function() False, 3)
                 File.AppendAllText(Path.Combine(array, "WebProxyLog.txt"), LogLine("DOM\ALICE", "a.example", "http://a.example/5"))
                 Assert.True(Pump(Function() m.ListView1.Items(1).SubItems(3).Text.EndsWith("/5")))
                 Assert.Equal({"http://a.example/4", "http://a.example/5"}, m.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).ToArray)
