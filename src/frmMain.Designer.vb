@@ -129,9 +129,9 @@ Partial Class frmMain
         '
         Me.ToolStripContainer1.TopToolStripPanel.Controls.Add(Me.MenuStrip1)
         Me.ToolStripContainer1.TopToolStripPanel.Controls.Add(Me.ToolStrip1)
-        ' Mono sizes an auto-sized tool strip panel to one row, which hides the toolbar under the
-        ' menu; without AutoSize the panel takes the height of both rows.
-        Me.ToolStripContainer1.TopToolStripPanel.AutoSize = False
+        ' Mono sizes this panel to one row, which hides the toolbar under the menu; the minimum
+        ' height keeps both rows, the menu (24) and the toolbar (25).
+        Me.ToolStripContainer1.TopToolStripPanel.MinimumSize = New System.Drawing.Size(0, 49)
         '
         'TabControl1
         '
