@@ -35,6 +35,18 @@ Public Class RulesTests
     End Sub
 
     <Fact>
+    Public Sub ABadStatementReachesTheReportsButNotTheImport()
+        FreshStatistics()
+        Assert.Throws(Of SqlClient.SqlException)(Function() New Data().Query("SELECT * FROM NoSuchTable"))
+        Dim d2 As New Data2
+        d2.Open()
+        Assert.Null(d2.QueryScalar("SELECT * FROM NoSuchTable"))
+        Assert.Equal(0, d2.NonQuery("INSERT INTO NoSuchTable VALUES (1)"))
+        Assert.Equal(0, d2.QueryScalar("SELECT COUNT(*) FROM Stats"))
+        d2.Close()
+    End Sub
+
+    <Fact>
     Public Sub AnEarlierLogImportedAfterALaterOneLeavesTheDayAsItIs()
         FreshStatistics()
         Dim later As String = MakeLog(Day.AddDays(1), 1, "dan", "d.example", 700, 7)
