@@ -31,6 +31,7 @@ Public Class MonitorControl
         Button1.Enabled = False : Button2.Enabled = True : GroupBox2.Enabled = False
         Dim t As Threading.Thread = New Threading.Thread(AddressOf StartLog2)
         t.Name = "t" & Now.Ticks.ToString
+        tLog = t
         t.Start()
 
     End Sub
@@ -39,8 +40,8 @@ Public Class MonitorControl
     End Sub
 
     ''' <summary>
-    ''' Runs on the worker thread started by StartLog. It polls the online log until bStop is set,
-    ''' and every row it adds goes through AddItems.
+    ''' Runs on the worker thread started by StartLog. It polls the online log until bStop is set
+    ''' or a newer run has started, and every row it adds goes through AddItems.
     ''' </summary>
     Private Sub StartLog2()
         Dim fpc As New FPCLib.FPC, filter As New FPCLib.FPCFilterExpressions, arr As FPCLib.FPCArray, isamine As Boolean, log As FPCLib.FPCLogContent
@@ -66,11 +67,12 @@ Public Class MonitorControl
             ' Entries are read from index 1 onward. The index advances even when no entry comes
             ' back, so an empty slot is skipped rather than retried.
             Dim nummer As Integer = 1
-            While Not bStop
+            While Not bStop AndAlso tLog Is Threading.Thread.CurrentThread
                 Dim l As FPCLib.FPCLogEntry = Nothing
                 l = log.Item(nummer)
                 nummer += 1
-                If Not IsNothing(l) Then
+                ' An entry that came while this run was stopped or replaced is not listed.
+                If Not IsNothing(l) AndAlso Not bStop AndAlso tLog Is Threading.Thread.CurrentThread Then
                     ' Entries whose URL is "-" are never listed.
                     If l.URL <> "-" Then
                         Dim li As New ListViewItem
@@ -193,6 +195,8 @@ Public Class MonitorControl
         BlockHost()
     End Sub
     Public bStop As Boolean = False
+    ' The thread of the newest polling run; an earlier run ends once it sees another thread here.
+    Private tLog As Threading.Thread
     Private Sub btnOpenUrl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenUrl.Click
         OpenUrl()
     End Sub

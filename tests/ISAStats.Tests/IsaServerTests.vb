@@ -48,7 +48,8 @@ Public Class IsaServerTests
     Public Sub MonitorRowPutsItsUserIntoTheFilterAndBlocksItsHost()
         Dim array As String = NewLocalArray()
         SetISAServer("")
-        File.WriteAllText(Path.Combine(array, "WebProxyLog.txt"), LogLine("carol", "c.example", "http://c.example/"))
+        Dim log As String = Path.Combine(array, "WebProxyLog.txt")
+        File.WriteAllText(log, LogLine("carol", "c.example", "http://c.example/"))
         Using f As New frmMain
             f.Show()
             f.TabControl1.SelectedIndex = 2
@@ -62,7 +63,19 @@ Public Class IsaServerTests
                 m.ListView1.Items(0).Selected = True
                 m.AddUserToParametersToolStripMenuItem.PerformClick()
                 Assert.Equal("carol", m.UsersContains)
-                Assert.True(Pump(Function() Not m.bStop))
+                ' Only the restarted run polls, with the new filter: it lists the log again, then
+                ' carol's new request once and eve's not at all. The same holds for a host.
+                Dim urls As Func(Of String) = Function() String.Join(" ", m.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text))
+                Assert.True(Pump(Function() m.ListView1.Items.Count = 2))
+                File.AppendAllText(log, LogLine("eve", "c.example", "http://c.example/eve") & LogLine("carol", "c.example", "http://c.example/2"))
+                Pump(Function() False, 3)
+                Assert.Equal("http://c.example/ http://c.example/ http://c.example/2", urls())
+                m.AddHostToParametersToolStripMenuItem.PerformClick()
+                Assert.Equal("c.example", m.HostsContains)
+                Assert.True(Pump(Function() m.ListView1.Items.Count = 5))
+                File.AppendAllText(log, LogLine("carol", "d.example", "http://d.example/") & LogLine("carol", "c.example", "http://c.example/3"))
+                Pump(Function() False, 3)
+                Assert.Equal("http://c.example/ http://c.example/ http://c.example/2 http://c.example/ http://c.example/2 http://c.example/3", urls())
                 OnDialog("frmBlockDomain", Sub(d) CType(d, frmBlockDomain).btnOK.PerformClick())
                 m.btnLock.PerformClick()
                 Assert.Equal({"c.example"}, File.ReadAllLines(Path.Combine(array, "DomainNameSets", "Blocked Domains.txt")))
