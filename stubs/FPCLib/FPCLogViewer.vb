@@ -46,12 +46,13 @@ Namespace FPCLib
         End Property
 
         ''' <summary>
-        ''' FPC_OP_LIKE: % stands for any run of characters, _ for one character; case-insensitive.
+        ''' FPC_OP_LIKE: the name matches when it contains the text, where % stands for any run of
+        ''' characters and _ for one character; case-insensitive.
         ''' </summary>
         Public Sub AddStringFilter(ByVal Criteria As FpcFilterCriteria, ByVal Condition As FpcFilterCondition, ByVal Value As String)
             Dim pattern As String = Regex.Escape(Value).Replace("%", ".*").Replace("_", ".")
             Me.Criteria.Add(Criteria)
-            Patterns.Add(New Regex("^" & pattern & "$", RegexOptions.IgnoreCase Or RegexOptions.Singleline))
+            Patterns.Add(New Regex(pattern, RegexOptions.IgnoreCase Or RegexOptions.Singleline))
         End Sub
     End Class
 

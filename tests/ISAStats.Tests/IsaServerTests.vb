@@ -13,16 +13,17 @@ Public Class IsaServerTests
         Dim array As String = NewLocalArray()
         SetISAServer("")
         File.WriteAllText(Path.Combine(array, "WebProxyLog.txt"),
-            LogLine("DOM\Alice", "a.example", "http://a.example/1") & LogLine("bob", "a.example", "http://a.example/2") &
-            LogLine("dom\alice", "b.example", "-") & LogLine("dom\alice", "a.example", "http://a.example/3") &
-            LogLine("dom\alice", "a.example", "http://a.example/4"))
+            LogLine("DOM\Alice", "www.a.example", "http://a.example/1") & LogLine("bob", "www.a.example", "http://a.example/2") &
+            LogLine("dom\alice", "www.b.example", "http://b.example/") & LogLine("dom\alice", "www.a.example", "-") &
+            LogLine("dom\alice", "www.a.example", "http://a.example/3") & LogLine("dom\alice", "www.a.example", "http://a.example/4"))
         Using f As New frmMain
             f.Show()
             f.TabControl1.SelectedIndex = 2
             Dim m As MonitorControl = f.MonitorControl1
             Try
-                m.UsersContains = "%alice"
-                m.HostsContains = "a.%"
+                ' Part of a name is enough: the boxes say "contains".
+                m.UsersContains = "ali"
+                m.HostsContains = "A.ex"
                 m.MaxLines = 2
                 m.Button1.PerformClick()
                 Assert.False(m.Button1.Enabled)
@@ -30,7 +31,7 @@ Public Class IsaServerTests
                 ' A request appended while the monitor runs, after it has waited idle a while, shows up
                 ' and pushes out the oldest row.
                 Pump(Function() False, 3)
-                File.AppendAllText(Path.Combine(array, "WebProxyLog.txt"), LogLine("DOM\ALICE", "a.example", "http://a.example/5"))
+                File.AppendAllText(Path.Combine(array, "WebProxyLog.txt"), LogLine("DOM\ALICE", "www.a.example", "http://a.example/5"))
                 Assert.True(Pump(Function() m.ListView1.Items(1).SubItems(3).Text.EndsWith("/5")))
                 Assert.Equal({"http://a.example/4", "http://a.example/5"}, m.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).ToArray)
                 Assert.Equal("dom\alice", m.ListView1.Items(1).SubItems(1).Text)
