@@ -60,11 +60,11 @@ Public Class Data2
         selectCommand.CommandText = QueryString
         selectCommand.Connection = dbConnection
         Dim Result As Object = Nothing
-        ' Any failure, a closed connection included, returns Nothing, the same as a query with
-        ' no rows.
+        ' Any failure, a closed connection included, reaches the caller; Nothing means no rows.
         Try
             Result = selectCommand.ExecuteScalar()
         Catch
+            Throw
         End Try
         Return Result
     End Function
@@ -81,10 +81,11 @@ Public Class Data2
             selectCommand.Parameters.Add(l.Key, l.Value)
         End While
         Dim Result As Object = Nothing
-        ' As above: errors and empty results both come back as Nothing.
+        ' As above: errors reach the caller, and only an empty result comes back as Nothing.
         Try
             Result = selectCommand.ExecuteScalar()
         Catch
+            Throw
         End Try
         Return Result
     End Function
@@ -95,10 +96,11 @@ Public Class Data2
         Dim updateCommand As SqlCommand = New SqlCommand
         updateCommand.CommandText = queryString
         updateCommand.Connection = dbConnection
-        ' Any failure returns 0, the same as a statement that changed no rows.
+        ' Any failure reaches the caller; 0 means a statement that changed no rows.
         Try
             result = updateCommand.ExecuteNonQuery()
         Catch
+            Throw
         End Try
         Return result
     End Function
@@ -115,10 +117,11 @@ Public Class Data2
         While l.MoveNext
             updateCommand.Parameters.Add(l.Key, l.Value)
         End While
-        ' As above: a failure returns 0, so it cannot be told from zero rows affected.
+        ' As above: a failure reaches the caller, so it is not taken for zero rows affected.
         Try
             result = updateCommand.ExecuteNonQuery()
         Catch
+            Throw
         End Try
         Return result
     End Function

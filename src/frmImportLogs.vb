@@ -127,8 +127,8 @@ Public Class frmImportLogs
     Me.ProgressBar2.Refresh()
     Me.Label1.Text = "Add statistics"
     Me.Label1.Refresh()
-    ' An exception ends this database's stats loop silently; the connection is still closed and
-    ' the next checked database is imported.
+    ' An exception ends this database's stats loop and is shown; the connection is still closed
+    ' and the next checked database is imported.
     Try
       Dim ss2 As List(Of Stats2.SitesStats)
       ss2 = s.Stats
@@ -179,6 +179,7 @@ Public Class frmImportLogs
         Me.ProgressBar2.Value = i
       Next
     Catch ex As Exception
+      Messages.ErrorMessage(Me.Text, ex.Message, ex.ToString)
     End Try
     da2.Close()
     Return

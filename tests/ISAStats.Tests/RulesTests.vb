@@ -35,15 +35,31 @@ Public Class RulesTests
     End Sub
 
     <Fact>
-    Public Sub ABadStatementReachesTheReportsButNotTheImport()
+    Public Sub ABadStatementOrLogReachesTheReportsAndTheImport()
         FreshStatistics()
         Assert.Throws(Of SqlClient.SqlException)(Function() New Data().Query("SELECT * FROM NoSuchTable"))
         Dim d2 As New Data2
+        Dim p As New Hashtable From {{"@n", 1}}
         d2.Open()
-        Assert.Null(d2.QueryScalar("SELECT * FROM NoSuchTable"))
-        Assert.Equal(0, d2.NonQuery("INSERT INTO NoSuchTable VALUES (1)"))
+        Assert.Throws(Of SqlClient.SqlException)(Function() d2.QueryScalar("SELECT * FROM NoSuchTable"))
+        Assert.Throws(Of SqlClient.SqlException)(Function() d2.QueryScalar("SELECT * FROM NoSuchTable WHERE n=@n", p))
+        Assert.Throws(Of SqlClient.SqlException)(Sub() d2.NonQuery("INSERT INTO NoSuchTable VALUES (1)"))
+        Assert.Throws(Of SqlClient.SqlException)(Sub() d2.NonQuery("INSERT INTO NoSuchTable VALUES (@n)", p))
         Assert.Equal(0, d2.QueryScalar("SELECT COUNT(*) FROM Stats"))
         d2.Close()
+        ' A log with a request of unknown size is not skipped in silence: the import shows why.
+        Dim log As String = MakeLog(Day.AddDays(2), 0, "eve", "e.example", DBNull.Value, 5)
+        Dim shown As Boolean = False
+        OnDialog("MessageBoxForm", Sub(m)
+                                       shown = True
+                                       m.Close()
+                                   End Sub)
+        Try
+            Import(log)
+        Finally
+            Execute(log, "UPDATE WebProxyLog SET bytesrecvd = 0 WHERE bytesrecvd IS NULL")
+        End Try
+        Assert.True(shown)
     End Sub
 
     <Fact>

@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 ''' statistics database, and what the report screens show.
 ''' </summary>
 Module StatsData
-    Private Sub Execute(ByVal database As String, ByVal sql As String, ByVal ParamArray values As Object())
+    Sub Execute(ByVal database As String, ByVal sql As String, ByVal ParamArray values As Object())
         Dim cs As String = ConfigurationManager.ConnectionStrings("ISAMSDEConnectionString").ConnectionString & "Database=" & database & ";"
         Using conn As New SqlConnection(cs)
             conn.Open()
