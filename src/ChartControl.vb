@@ -4,9 +4,14 @@ Public Class ChartControl
         Public Value As Int64
     End Structure
     Sub View(ByVal Value As List(Of ChartItems))
+        ' The bars of the last view are disposed, not only taken off the panel.
+        For i As Integer = FlowLayoutPanel1.Controls.Count - 1 To 0 Step -1
+            FlowLayoutPanel1.Controls(i).Dispose()
+        Next
         FlowLayoutPanel1.Controls.Clear()
 
-        Dim TotalValue As Int64
+        ' Kept as a fraction, so that many small entries still add up to a bar.
+        Dim TotalValue As Double
 
         Dim MaxValue As Int64 = 0
         Dim MaxTextSize As Integer = 0
