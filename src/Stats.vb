@@ -221,25 +221,28 @@ Public Class Stats
         For u = 0 To UsersNames.Count - 1
             ' Создаем имя файла
             FileName = UsersNames(u).Replace("\", "_")
-            ' OpenOrCreate keeps the existing file length, so rewriting a day with fewer lines
-            ' leaves the tail of the old file after the new content.
-            fs = New FileStream(FolderName & "\Users\" & FileName, FileMode.OpenOrCreate, FileAccess.Write)
+            ' Create empties an existing file, so rewriting a day with fewer lines leaves no tail
+            ' of the old file after the new content.
+            fs = New FileStream(FolderName & "\Users\" & FileName, FileMode.Create, FileAccess.Write)
             sw = New StreamWriter(fs)
 
-            ' получаем статистику по текущему пользователю
-            CurUserStats = Me.Sites(UsersNames(u))
-            For i = 0 To CurUserStats.Count - 1
-                ' A line looks like "host|1200|300|1500".
-                line = CurUserStats(i).DestHost & "|" & CurUserStats(i).BytesRecvd.ToString & "|" & _
-                                         CurUserStats(i).BytesSent.ToString & "|" & CurUserStats(i).BytesSum.ToString
-                sw.WriteLine(line)
-            Next
-            sw.Close()
-            fs.Close()
+            Try
+                ' получаем статистику по текущему пользователю
+                CurUserStats = Me.Sites(UsersNames(u))
+                For i = 0 To CurUserStats.Count - 1
+                    ' A line looks like "host|1200|300|1500".
+                    line = CurUserStats(i).DestHost & "|" & CurUserStats(i).BytesRecvd.ToString & "|" & _
+                                             CurUserStats(i).BytesSent.ToString & "|" & CurUserStats(i).BytesSum.ToString
+                    sw.WriteLine(line)
+                Next
+            Finally
+                sw.Close()
+                fs.Close()
+            End Try
         Next
 
         ' создаем журнал сайтов
-        fs = New FileStream(FolderName & "\Sites.log", FileMode.OpenOrCreate, FileAccess.Write)
+        fs = New FileStream(FolderName & "\Sites.log", FileMode.Create, FileAccess.Write)
         sw = New StreamWriter(fs)
         SitesStats = Me.Sites
         For s = 0 To SitesStats.Count - 1
@@ -252,7 +255,7 @@ Public Class Stats
 
         ' создаем журнал пользователей
 
-        fs = New FileStream(FolderName & "\Users.log", FileMode.OpenOrCreate, FileAccess.Write)
+        fs = New FileStream(FolderName & "\Users.log", FileMode.Create, FileAccess.Write)
         sw = New StreamWriter(fs)
         UsersStats = Me.Users
         For u = 0 To UsersStats.Count - 1
