@@ -54,22 +54,26 @@ Public Class HostsTabControl
         End Set
     End Property
 
+    ' The period of the hosts shown, as it was when Generate was pressed.
+    Private datFrom, datTo As Date
+
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' The users list belongs to the previously chosen host, so it is cleared before hosts are
         ' listed again.
         UsersStatsListControl2.ClearView()
+        datFrom = Converting.FromDate(DateTimePicker1.Value) : datTo = Converting.ToDate(DateTimePicker2.Value)
         SitesStatsListControl1.View( _
-            Converting.FromDate(DateTimePicker1.Value), Converting.ToDate(DateTimePicker2.Value), _
+            datFrom, datTo, _
             txtHostLike.Text, numHostsTop.Value, cmbHostsField.SelectedIndex)
     End Sub
 
     ''' <summary>
-    ''' Dates and filters are read again when a host is chosen, so changing them after Generate
-    ''' makes the users list disagree with the hosts shown.
+    ''' The users filters are read when a host is chosen; the period stays that of the hosts shown,
+    ''' even if the date pickers were changed after Generate.
     ''' </summary>
     Private Sub SitesStatsListControl1_Selected(ByVal SiteName As String) Handles SitesStatsListControl1.Selected
         UsersStatsListControl2.View( _
-            Converting.FromDate(DateTimePicker1.Value), Converting.ToDate(DateTimePicker2.Value), _
+            datFrom, datTo, _
             SiteName, txtUsersLike.Text, numUsersTop.Value, cmbUsersField.SelectedIndex)
     End Sub
 

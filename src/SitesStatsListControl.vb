@@ -278,6 +278,7 @@ Public Class SitesStatsListControl
             frmReport.View(_datFrom, _datTo, aStats)
         End If
         frmReport.ShowDialog()
+        frmReport.Dispose()
     End Sub
 
     Private Sub btnOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpen.Click

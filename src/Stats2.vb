@@ -29,7 +29,7 @@ Public Class Stats2
 
         If Database <> "" Then
             LogDate = Database.Substring(7, 8)
-            Me.connectionString += Me.connectionString & "Database=" & Database & ";"
+            Me.connectionString = Me.connectionString & "Database=" & Database & ";"
         End If
     End Sub
 

@@ -178,6 +178,7 @@ Public Class UsersStatsListControl
             Print.View(_datFrom, _datTo, Stat)
         End If
         Print.ShowDialog()
+        Print.Dispose()
     End Sub
 
 End Class

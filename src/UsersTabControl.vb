@@ -51,16 +51,20 @@ Public Class UsersTabControl
         End Set
     End Property
 
+    ' The period of the users shown, as it was when Generate was pressed.
+    Private datFrom, datTo As Date
+
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         SitesStatsListControl2.ClearView()
+        datFrom = Converting.FromDate(DateTimePicker1.Value) : datTo = Converting.ToDate(DateTimePicker2.Value)
         UsersStatsListControl1.View( _
-            Converting.FromDate(DateTimePicker1.Value), Converting.ToDate(DateTimePicker2.Value), _
+            datFrom, datTo, _
             txtUsersLike.Text, numUsersTop.Value, cmbUsersField.SelectedIndex)
     End Sub
 
     Private Sub UsersStatsListControl1_Selected(ByVal ClientName As String) Handles UsersStatsListControl1.Selected
         SitesStatsListControl2.View( _
-            Converting.FromDate(DateTimePicker1.Value), Converting.ToDate(DateTimePicker2.Value), _
+            datFrom, datTo, _
             ClientName, txtHostLike.Text, numHostsTop.Value, cmbHostsField.SelectedIndex)
     End Sub
 

@@ -7,8 +7,8 @@ Public Class frmReportYear
         Dim r As New Reports
         Dim year As Integer = CType(ComboBox1.Text, Integer)
         Dim lst As New List(Of ReportYear)
-        ' Runs from December down to January, so the list is bound in that order.
-        For i As Integer = 12 To 1 Step -1
+        ' Runs from January to December, so the list is bound in that order.
+        For i As Integer = 1 To 12
             Dim TrafficByMonth As Reports.Traffics = r.Traffic(New Date(year, i, 1), New Date(year, i, Date.DaysInMonth(year, i)))
             Dim ReportYear As ReportYear
             ReportYear = New ReportYear

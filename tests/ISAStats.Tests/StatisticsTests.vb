@@ -153,9 +153,9 @@ Public Class StatisticsTests
             f.mnuReportsYear.PerformClick()
             Assert.Equal({"2022", "2023", "2024"}, years)
             Assert.True(rendered)
-            ' December first: March is the tenth row.
+            ' January first: March is the third row.
             Assert.Equal(12, months.Length)
-            Assert.Equal("4", months(9))
+            Assert.Equal("4", months(2))
             Dim days As String() = Nothing
             OnDialog("frmReportMonth", Sub(d)
                                            Dim m As frmReportMonth = d
