@@ -32,6 +32,8 @@ Public Class MonitorControl
         Dim t As Threading.Thread = New Threading.Thread(AddressOf StartLog2)
         t.Name = "t" & Now.Ticks.ToString
         tLog = t
+        ' The filters are read here, on the UI thread, for the run to use.
+        sUsersLike = txtUsersLike.Text : sHostLike = txtHostLike.Text
         t.Start()
 
     End Sub
@@ -57,20 +59,20 @@ Public Class MonitorControl
             ' Cleared before the loop so that an earlier stop does not end this run at once.
             bStop = False
             ' An empty box adds no user condition, so all users are shown.
-            If txtUsersLike.Text <> "" Then filter.AddStringFilter(FPCLib.FpcFilterCriteria.C_USER_NAME, FPCLib.FpcFilterCondition.FPC_OP_LIKE, txtUsersLike.Text)
-            If txtHostLike.Text <> "" Then filter.AddStringFilter(FPCLib.FpcFilterCriteria.C_DEST_HOST, FPCLib.FpcFilterCondition.FPC_OP_LIKE, txtHostLike.Text)
+            If sUsersLike <> "" Then filter.AddStringFilter(FPCLib.FpcFilterCriteria.C_USER_NAME, FPCLib.FpcFilterCondition.FPC_OP_LIKE, sUsersLike)
+            If sHostLike <> "" Then filter.AddStringFilter(FPCLib.FpcFilterCriteria.C_DEST_HOST, FPCLib.FpcFilterCondition.FPC_OP_LIKE, sHostLike)
 
 
             log = arr.LogViewer.LogContentOnline
             log.ExecuteQuery(filter, 10000)
 
-            ' Entries are read from index 1 onward. The index advances even when no entry comes
-            ' back, so an empty slot is skipped rather than retried.
+            ' Entries are read from index 1 onward. The index advances only when an entry comes
+            ' back, so a slot not yet filled is asked for again until its entry arrives.
             Dim nummer As Integer = 1
             While Not bStop AndAlso tLog Is Threading.Thread.CurrentThread
                 Dim l As FPCLib.FPCLogEntry = Nothing
                 l = log.Item(nummer)
-                nummer += 1
+                If Not IsNothing(l) Then nummer += 1
                 ' An entry that came while this run was stopped or replaced is not listed.
                 If Not IsNothing(l) AndAlso Not bStop AndAlso tLog Is Threading.Thread.CurrentThread Then
                     ' Entries whose URL is "-" are never listed.
@@ -99,9 +101,9 @@ Public Class MonitorControl
             If isamine Then fpc.Arrays.Disconnect(arr)
         Catch ex As Exception
             Messages.ErrorMessage(My.Application.Info.Title, ex.Message, ex.ToString)
-            ' Resets the Start and Stop buttons so that Start can be pressed again after a
-            ' failure.
-            StopLog()
+            ' Resets the Start and Stop buttons, on the UI thread, so that Start can be pressed
+            ' again after a failure.
+            Me.Invoke(New MethodInvoker(AddressOf StopLog))
         Finally
             log = Nothing
             filter = Nothing
@@ -197,6 +199,8 @@ Public Class MonitorControl
     Public bStop As Boolean = False
     ' The thread of the newest polling run; an earlier run ends once it sees another thread here.
     Private tLog As Threading.Thread
+    ' The user and host filters of the newest run, read by StartLog.
+    Private sUsersLike, sHostLike As String
     Private Sub btnOpenUrl_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenUrl.Click
         OpenUrl()
     End Sub

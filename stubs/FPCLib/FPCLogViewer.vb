@@ -59,42 +59,31 @@ Namespace FPCLib
     Public Class FPCLogContent
         Private _LogFile As String
         Private _Filter As FPCFilterExpressions
-        ' The online log is a row of slots: each slot asked for takes the next matching entry of the
-        ' file, or stays empty when none comes in time, and keeps its answer.
-        Private _Slots As New Dictionary(Of Integer, FPCLogEntry)
-        Private _Handed As Integer
 
         Friend Sub New(ByVal LogFile As String)
             _LogFile = LogFile
         End Sub
 
         ''' <summary>
-        ''' Remembers the filters and starts with no slot filled; MaxEntries is not used.
+        ''' Remembers the filters; MaxEntries is not used.
         ''' </summary>
         Public Sub ExecuteQuery(ByVal Filter As FPCFilterExpressions, Optional ByVal MaxEntries As Integer = 0)
             _Filter = Filter
-            _Slots.Clear()
-            _Handed = 0
         End Sub
 
         ''' <summary>
-        ''' The entry in slot Index. A slot not asked for before takes the next entry of the file that
-        ''' matches all filters; the file is read again on each try, so lines appended after
-        ''' ExecuteQuery count. When there is no such entry yet, waits up to about a second for one,
-        ''' else the slot stays empty and gives Nothing. Outside a query, Nothing.
+        ''' The Index-th (1-based) entry that matches all filters. The file is read again on each
+        ''' try, so lines appended after ExecuteQuery count; when there is no such entry yet, waits
+        ''' up to about a second for one, then returns Nothing. Outside a query, Nothing.
         ''' </summary>
         Public Function Item(ByVal Index As Integer) As FPCLogEntry
             If _Filter Is Nothing Then Return Nothing
-            If _Slots.ContainsKey(Index) Then Return _Slots(Index)
-            Dim entry As FPCLogEntry = Nothing
             For tries As Integer = 0 To 10
-                entry = FindEntry(_Handed + 1)
-                If entry IsNot Nothing OrElse tries = 10 Then Exit For
-                Threading.Thread.Sleep(100)
+                Dim entry As FPCLogEntry = FindEntry(Index)
+                If entry IsNot Nothing Then Return entry
+                If tries < 10 Then Threading.Thread.Sleep(100)
             Next
-            If entry IsNot Nothing Then _Handed += 1
-            _Slots(Index) = entry
-            Return entry
+            Return Nothing
         End Function
 
         Public Sub EndQuery()
