@@ -38,7 +38,8 @@ Public Class Settings
 	''' <param name="prop">Настройки</param>
 	''' <remarks>Сохраняются в подраздел SeltaZo\ISAStats раздела HKEY_CURRENT_USER\Software</remarks>
 	Public Sub Save(ByVal prop As Props)
-		Dim setBase As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True).CreateSubKey("SeltaZo")
+		Dim setSoftware As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
+		Dim setBase As Microsoft.Win32.RegistryKey = setSoftware.CreateSubKey("SeltaZo")
 		Dim setTask As Microsoft.Win32.RegistryKey = setBase.CreateSubKey("ISAStats")
 		' Bounds are written only for a normal window. While the window is maximized the stored
 		' values keep the last restored size, and Read returns them for un-maximizing.
@@ -51,31 +52,33 @@ Public Class Settings
 		' A Boolean is stored as the text True or False, and Read turns it back with CBool.
 		setTask.SetValue("Maximized", prop.Maximized)
 
-		setTask.SetValue("U_HL", prop.Users_HostsLike)
+		' A filter that is Nothing, as after a first-run Read, is written as an empty one, since
+		' SetValue rejects Nothing.
+		setTask.SetValue("U_HL", If(prop.Users_HostsLike, ""))
 		setTask.SetValue("U_HT", prop.Users_HostsTop)
-		setTask.SetValue("U_UL", prop.Users_UsersLike)
+		setTask.SetValue("U_UL", If(prop.Users_UsersLike, ""))
 		setTask.SetValue("U_UT", prop.Users_UsersTop)
 		setTask.SetValue("U_UF", prop.Users_UsersField)
 		setTask.SetValue("U_HF", prop.Users_HostsField)
 
-		setTask.SetValue("H_HL", prop.Hosts_HostsLike)
+		setTask.SetValue("H_HL", If(prop.Hosts_HostsLike, ""))
 		setTask.SetValue("H_HT", prop.Hosts_HostsTop)
-		setTask.SetValue("H_UL", prop.Hosts_UsersLike)
+		setTask.SetValue("H_UL", If(prop.Hosts_UsersLike, ""))
 		setTask.SetValue("H_UT", prop.Hosts_UsersTop)
 		setTask.SetValue("H_UF", prop.Hosts_UsersField)
 		setTask.SetValue("H_HF", prop.Hosts_HostsField)
 
-		setTask.SetValue("M_UC", prop.Monitor_UsersContains)
-		setTask.SetValue("M_HC", prop.Monitor_HostsContains)
+		setTask.SetValue("M_UC", If(prop.Monitor_UsersContains, ""))
+		setTask.SetValue("M_HC", If(prop.Monitor_HostsContains, ""))
 		setTask.SetValue("M_ML", prop.Monitor_MaxLines)
 
-		' From here on, a failed write is skipped and both keys are still closed. A Nothing
+		' From here on, a failed write is skipped and the keys are still closed. A Nothing
 		' connection string, which SetValue rejects, is simply not written.
 		On Error Resume Next
 		setTask.SetValue("CS_ISAStats", prop.ISAStatsConnectionString)
 		setTask.SetValue("CS_ISAMSDE", prop.ISAMSDEConnectionString)
 
-		setTask.Close() : setBase.Close() 'Сохраняем изменения реестра
+		setTask.Close() : setBase.Close() : setSoftware.Close() 'Сохраняем изменения реестра
 		'destroy objects
 		setBase = Nothing : setTask = Nothing
 	End Sub
@@ -90,7 +93,8 @@ Public Class Settings
 		' defaults.
 		Dim prop As New Props : prop.First = True
 		Try
-			Dim setBase As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True).OpenSubKey("SeltaZo")
+			Dim setSoftware As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
+			Dim setBase As Microsoft.Win32.RegistryKey = setSoftware.OpenSubKey("SeltaZo")
 			Dim setTask As Microsoft.Win32.RegistryKey = setBase.OpenSubKey("ISAStats")
 			prop.Left = CInt(setTask.GetValue("Left"))
 			prop.Top = CInt(setTask.GetValue("Top"))
@@ -123,7 +127,7 @@ Public Class Settings
 
 			prop.First = False
 
-			setTask.Close() : setBase.Close()
+			setTask.Close() : setBase.Close() : setSoftware.Close()
 		Catch
 		End Try
 

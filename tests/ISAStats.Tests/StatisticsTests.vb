@@ -23,6 +23,11 @@ Public Class StatisticsTests
         Dim r As New Reports
         Assert.Equal(0, r.Traffic(New Date(2000, 1, 1), Now).BytesSum)
         Assert.Equal(0, New Data().QueryScalar("SELECT COUNT(*) FROM Clients"))
+        ' On a first run, before any settings are saved, the connection string is kept as well.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\SeltaZo\ISAStats")
+        Call New frmInstallDatabase().Install(cs)
+        Assert.Equal(cs, New Settings().Read().ISAStatsConnectionString)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\SeltaZo\ISAStats")
     End Sub
 
     <Fact>
