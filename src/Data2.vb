@@ -61,11 +61,7 @@ Public Class Data2
         selectCommand.Connection = dbConnection
         Dim Result As Object = Nothing
         ' Any failure, a closed connection included, reaches the caller; Nothing means no rows.
-        Try
-            Result = selectCommand.ExecuteScalar()
-        Catch
-            Throw
-        End Try
+        Result = selectCommand.ExecuteScalar()
         Return Result
     End Function
 
@@ -82,11 +78,7 @@ Public Class Data2
         End While
         Dim Result As Object = Nothing
         ' As above: errors reach the caller, and only an empty result comes back as Nothing.
-        Try
-            Result = selectCommand.ExecuteScalar()
-        Catch
-            Throw
-        End Try
+        Result = selectCommand.ExecuteScalar()
         Return Result
     End Function
 
@@ -97,11 +89,7 @@ Public Class Data2
         updateCommand.CommandText = queryString
         updateCommand.Connection = dbConnection
         ' Any failure reaches the caller; 0 means a statement that changed no rows.
-        Try
-            result = updateCommand.ExecuteNonQuery()
-        Catch
-            Throw
-        End Try
+        result = updateCommand.ExecuteNonQuery()
         Return result
     End Function
 
@@ -118,11 +106,7 @@ Public Class Data2
             updateCommand.Parameters.Add(l.Key, l.Value)
         End While
         ' As above: a failure reaches the caller, so it is not taken for zero rows affected.
-        Try
-            result = updateCommand.ExecuteNonQuery()
-        Catch
-            Throw
-        End Try
+        result = updateCommand.ExecuteNonQuery()
         Return result
     End Function
 End Class
