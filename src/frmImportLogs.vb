@@ -44,7 +44,6 @@ Public Class frmImportLogs
       End If
       CheckedListBox1.Items.Add(DbList(i), CheckState)
     Next
-    Return
   End Sub
 
   Public Sub Import()
@@ -70,7 +69,6 @@ Public Class frmImportLogs
 
     Me.Button3.Enabled = True
     Me.Button1.Enabled = True
-    Return
   End Sub
 
   Public Sub WriteStats(ByVal Database As String)
@@ -182,21 +180,18 @@ Public Class frmImportLogs
       Messages.ErrorMessage(Me.Text, ex.Message, ex.ToString)
     End Try
     da2.Close()
-    Return
   End Sub
 
   Private Sub btnSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectAll.Click
     For i As Integer = 0 To Me.CheckedListBox1.Items.Count - 1
       CheckedListBox1.SetItemChecked(i, True)
     Next
-    Return
   End Sub
 
   Private Sub btnUnselectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnselectAll.Click
     For i As Integer = 0 To Me.CheckedListBox1.Items.Count - 1
       CheckedListBox1.SetItemChecked(i, False)
     Next
-    Return
   End Sub
 
   Private Sub btnSelectLast_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectLast.Click
@@ -208,7 +203,6 @@ Public Class frmImportLogs
       If (dt.Day = dtd.Day And dt.Month = dtd.Month And dt.Year = dtd.Year) Then CheckState = True
       CheckedListBox1.SetItemChecked(i, CheckState)
     Next
-    Return
   End Sub
 
   Private Sub btnSelectToday_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectToday.Click
@@ -220,7 +214,6 @@ Public Class frmImportLogs
       If (dt.Day = dtd.Day And dt.Month = dtd.Month And dt.Year = dtd.Year) Then CheckState = True
       CheckedListBox1.SetItemChecked(i, CheckState)
     Next
-    Return
   End Sub
 
   ''' <summary>
@@ -234,7 +227,6 @@ Public Class frmImportLogs
         CheckedListBox1.SetItemChecked(i, True)
       End If
     Next
-    Return
   End Sub
 
 End Class
