@@ -6,13 +6,13 @@ Public Class frmImportLogs
   ''' <summary>
   ''' By default every listed database is checked when the form loads.
   ''' </summary>
-  Private _ImportTypes As ImportTypes = frmImportLogs.ImportTypes.All
+  Private _ImportType As ImportTypes = frmImportLogs.ImportTypes.All
   Public Property ImportType() As ImportTypes
     Get
-      Return _ImportTypes
+      Return _ImportType
     End Get
     Set(ByVal value As ImportTypes)
-      _ImportTypes = value
+      _ImportType = value
     End Set
   End Property
 
@@ -34,9 +34,9 @@ Public Class frmImportLogs
     Me.CheckedListBox1.Items.Clear()
     For i As Integer = 0 To DbList.Count - 1
       Dim CheckState As Boolean = False
-      If (_ImportTypes = ImportTypes.All) Then CheckState = True
+      If (_ImportType = ImportTypes.All) Then CheckState = True
       ' Checks only the database dated yesterday by the local clock; the time of day is ignored.
-      If (_ImportTypes = ImportTypes.Last) Then
+      If (_ImportType = ImportTypes.Last) Then
         Dim DbDate As String = DbList(i).Substring(7, 8)
         Dim dt As New DateTime(DbDate.Substring(0, 4), DbDate.Substring(4, 2), DbDate.Substring(6, 2))
         Dim dtd As DateTime = Now.AddDays(-1)
