@@ -180,8 +180,6 @@ Public Class SitesStatsListControl
     End Sub
 
     Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
-        Dim bUP As Boolean = True
-
         Comparer.ColumnIndex = e.Column
 
         ' Clear every header icon so only the clicked column shows one.
@@ -190,12 +188,11 @@ Public Class SitesStatsListControl
         Next
 
         ' Image 1 is SortDown.gif and 2 is SortUp.gif in ImageList1. The icon follows
-        ' Comparer.SortAscending as read before Sort runs. bUP is always True, so that case
-        ' matches an ascending sort.
+        ' Comparer.SortAscending as read before Sort runs.
         Select Case Comparer.SortAscending
             Case False
                 Me.ListView1.Columns(e.Column).ImageIndex = 1
-            Case bUP
+            Case True
                 Me.ListView1.Columns(e.Column).ImageIndex = 2
         End Select
 

@@ -128,18 +128,16 @@ Public Class UsersStatsListControl
     ''' first, so only the clicked column shows an arrow.
     ''' </summary>
     Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
-        Const FALSE_ As Boolean = False
-        Const TRUE_ As Boolean = Not FALSE_
         Dim x As Integer
         Comparer.ColumnIndex = e.Column
         For x = 0 To ListView1.Columns.Count - 1
             ListView1.Columns(x).ImageIndex = -1
         Next
         Select Case Comparer.SortAscending
-            Case FALSE_
+            Case False
                 ' Image 1 is SortDown and image 2 is SortUp in ImageList1.
                 ListView1.Columns(e.Column).ImageIndex = 1
-            Case TRUE_
+            Case True
                 ListView1.Columns(e.Column).ImageIndex = 2
         End Select
         ListView1.Sort()
