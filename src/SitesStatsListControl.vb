@@ -11,7 +11,7 @@ Public Class SitesStatsListControl
         Me.lblSummary.Text = ""
     End Sub
 
-    Public Shadows Sub View(ByVal datFrom As Date, _
+    Public Sub View(ByVal datFrom As Date, _
                             ByVal datTo As Date, _
                             ByVal HostsLike As String, _
                             ByVal Top As Integer, _
@@ -96,7 +96,7 @@ Public Class SitesStatsListControl
     ''' This is the same fill as the other View, but the data comes from SitesByUser and the client
     ''' is remembered for printing.
     ''' </summary>
-    Public Shadows Sub View(ByVal datFrom As Date, _
+    Public Sub View(ByVal datFrom As Date, _
                             ByVal datTo As Date, _
                             ByVal ClientName As String, _
                             ByVal HostsLike As String, _
