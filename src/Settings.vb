@@ -100,8 +100,6 @@ Public Class Settings
 			prop.Top = CInt(setTask.GetValue("Top"))
 			prop.Width = CInt(setTask.GetValue("Width"))
 			prop.Height = CInt(setTask.GetValue("Height"))
-			prop.Width = CInt(setTask.GetValue("Width"))
-			prop.Height = CInt(setTask.GetValue("Height"))
 			prop.Maximized = CBool(setTask.GetValue("Maximized"))
 
 			prop.Users_HostsLike = CStr(setTask.GetValue("U_HL"))
