@@ -59,10 +59,8 @@ Public Class Data2
         Dim selectCommand As SqlCommand = New SqlCommand
         selectCommand.CommandText = QueryString
         selectCommand.Connection = dbConnection
-        Dim Result As Object = Nothing
         ' Any failure, a closed connection included, reaches the caller; Nothing means no rows.
-        Result = selectCommand.ExecuteScalar()
-        Return Result
+        Return selectCommand.ExecuteScalar()
     End Function
 
     ' Read Query Scalar
@@ -76,26 +74,21 @@ Public Class Data2
         While l.MoveNext
             selectCommand.Parameters.Add(l.Key, l.Value)
         End While
-        Dim Result As Object = Nothing
         ' As above: errors reach the caller, and only an empty result comes back as Nothing.
-        Result = selectCommand.ExecuteScalar()
-        Return Result
+        Return selectCommand.ExecuteScalar()
     End Function
 
     ' Non Query Action
     Public Function NonQuery(ByVal queryString As String) As Integer
-        Dim result As Integer = 0
         Dim updateCommand As SqlCommand = New SqlCommand
         updateCommand.CommandText = queryString
         updateCommand.Connection = dbConnection
         ' Any failure reaches the caller; 0 means a statement that changed no rows.
-        result = updateCommand.ExecuteNonQuery()
-        Return result
+        Return updateCommand.ExecuteNonQuery()
     End Function
 
     ' Non Query Action
     Public Function NonQuery(ByVal queryString As String, ByVal dbParam As Hashtable) As Integer
-        Dim result As Integer = 0
         Dim updateCommand As SqlCommand = New SqlCommand
         updateCommand.CommandText = queryString
         updateCommand.Connection = dbConnection
@@ -106,7 +99,6 @@ Public Class Data2
             updateCommand.Parameters.Add(l.Key, l.Value)
         End While
         ' As above: a failure reaches the caller, so it is not taken for zero rows affected.
-        result = updateCommand.ExecuteNonQuery()
-        Return result
+        Return updateCommand.ExecuteNonQuery()
     End Function
 End Class
