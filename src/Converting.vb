@@ -2,25 +2,23 @@ Public Class Converting
     Public Shared Function FromDate(ByVal dat As DateTime) As DateTime
         ' Drops the time of day so the value can open a day range; the result has DateTimeKind
         ' Unspecified whatever the input kind.
-        Dim ldat As New DateTime(dat.Year, dat.Month, dat.Day, 0, 0, 0)
-        Return ldat
+        Return New DateTime(dat.Year, dat.Month, dat.Day, 0, 0, 0)
     End Function
 
     Public Shared Function ToDate(ByVal dat As DateTime) As DateTime
         ' Upper bound of the same day to the whole second, e.g. 5 Mar 14:20 becomes 5 Mar
         ' 23:59:59.
-        Dim ldat As New DateTime(dat.Year, dat.Month, dat.Day, 23, 59, 59)
-        Return ldat
+        Return New DateTime(dat.Year, dat.Month, dat.Day, 23, 59, 59)
     End Function
 
     'Change IP dec. format to dotted
     Public Shared Function IP2Dotted(ByVal ip As Long) As String
         Dim t1 As Long, t2 As Long, t3 As Long, t4 As Long
         ' Int floors each Double division; e.g. 3232235777 gives 192.168.1.1.
-        t1 = Int((ip / 16777216))
+        t1 = Int(ip / 16777216)
         t2 = Int((ip - (t1 * 16777216)) / 65536)
         t3 = Int((ip - (t1 * 16777216) - (t2 * 65536)) / 256)
-        t4 = Int((ip - (t1 * 16777216) - (t2 * 65536) - (t3 * 256)))
+        t4 = Int(ip - (t1 * 16777216) - (t2 * 65536) - (t3 * 256))
         Return t1.ToString & "." & t2.ToString & "." & t3.ToString & "." & t4.ToString
     End Function
 
@@ -47,8 +45,7 @@ Public Class Converting
         ' exceed MaxLength, e.g. ".../page.htm".
         If Str.Length > MaxLength Then
             Dim arr() As String = Str.Split("/"c)
-            Dim Res As String = arr((arr.Length - 1))
-            Return ".../" & Res
+            Return ".../" & arr(arr.Length - 1)
         Else
             Return Str
         End If
