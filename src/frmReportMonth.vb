@@ -6,18 +6,18 @@ Public Class frmReportMonth
     ''' </summary>
     Sub View()
         Dim r = New Reports
-        Dim Year, t1, t2 As Integer
+        Dim Year, Month, Day As Integer
         Year = ComboBox1.Text
         ' Month items are added 1 to 12 in order, so the index plus one is the month number.
-        t1 = ComboBox2.SelectedIndex + 1
+        Month = ComboBox2.SelectedIndex + 1
 
         Dim lst As New List(Of ReportMonth)
-        For t2 = 1 To DateTime.DaysInMonth(Year, t1)
-            Dim tr = r.Traffic(New DateTime(Year, t1, t2, 0, 0, 0), New DateTime(Year, t1, t2, 23, 59, 59))
+        For Day = 1 To DateTime.DaysInMonth(Year, Month)
+            Dim tr = r.Traffic(New DateTime(Year, Month, Day, 0, 0, 0), New DateTime(Year, Month, Day, 23, 59, 59))
             Dim rt = New ReportMonth
-            rt.MonthName = System.Globalization.DateTimeFormatInfo.CurrentInfo.GetMonthName(t1)
+            rt.MonthName = System.Globalization.DateTimeFormatInfo.CurrentInfo.GetMonthName(Month)
             rt.MonthName += " " + Year.ToString
-            rt.Day = t2
+            rt.Day = Day
             ' Bytes become megabytes, so 5,242,880 bytes gives 5.0.
             rt.BytesSum = tr.BytesSum / 1024.0 ^ 2
             rt.BytesSent = tr.BytesSent / 1024.0 ^ 2
@@ -41,10 +41,10 @@ Public Class frmReportMonth
         ComboBox1.Items.Clear()
 
         Dim r = New Reports
-        Dim dt2 As DateTime = r.GetMinDate()
-        Dim dt1 As DateTime = r.GetMaxDate()
-        Dim Year1 As Integer = dt2.Year
-        Dim Year2 As Integer = dt1.Year
+        Dim DtFrom As DateTime = r.GetMinDate()
+        Dim DtTo As DateTime = r.GetMaxDate()
+        Dim Year1 As Integer = DtFrom.Year
+        Dim Year2 As Integer = DtTo.Year
         For t = Year1 To Year2
             ComboBox1.Items.Add(t)
         Next
