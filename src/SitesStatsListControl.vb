@@ -30,7 +30,7 @@ Public Class SitesStatsListControl
         _ClientName = ""
 
         Dim nSum As Long
-        Dim fSum As Single
+        Dim PercentPerByte As Single
 
         Dim Report As New Reports
         Me.ListView1.Items.Clear()
@@ -45,9 +45,9 @@ Public Class SitesStatsListControl
             nSum = nSum + aStats(i).BytesSum
         Next
 
-        ' fSum is the percent per byte. Example: with 1000 bytes in total, fSum is 0.1, so a host
-        ' with 250 bytes shows 25.00. When nSum is 0, this Single division does not throw.
-        fSum = 100 / nSum
+        ' Example: with 1000 bytes in total, PercentPerByte is 0.1, so a host with 250 bytes shows
+        ' 25.00. When nSum is 0, this Single division does not throw.
+        PercentPerByte = 100 / nSum
         For i As Integer = 0 To aStats.Count - 1
             Dim LstViewItem As New ListViewItem
             LstViewItem.Text = aStats(i).HostName
@@ -71,9 +71,9 @@ Public Class SitesStatsListControl
             LstViewItem.SubItems.Add(LstViewSubItem2)
 
             Dim LstViewSubItem3 As New ListViewItem.ListViewSubItem
-            LstViewSubItem3.Text = Format(fSum * aStats(i).BytesSum, "0.00")
+            LstViewSubItem3.Text = Format(PercentPerByte * aStats(i).BytesSum, "0.00")
             ' The unrounded percent goes in the Tag and the two-decimal string in the Text.
-            LstViewSubItem3.Tag = fSum * aStats(i).BytesSum
+            LstViewSubItem3.Tag = PercentPerByte * aStats(i).BytesSum
             LstViewItem.SubItems.Add(LstViewSubItem3)
 
             LstViewItem.ImageIndex = 0
@@ -114,7 +114,7 @@ Public Class SitesStatsListControl
         Me.btnPrint.Enabled = False
 
         Dim nSum As Long
-        Dim fSum As Single
+        Dim PercentPerByte As Single
 
         Dim Report As New Reports
         Me.ListView1.Items.Clear()
@@ -127,7 +127,7 @@ Public Class SitesStatsListControl
             nSum = nSum + aStats(i).BytesSum
         Next
 
-        fSum = 100 / nSum
+        PercentPerByte = 100 / nSum
         For i As Integer = 0 To aStats.Count - 1
             Dim LstViewItem As New ListViewItem
             LstViewItem.Text = aStats(i).HostName
@@ -149,8 +149,8 @@ Public Class SitesStatsListControl
             LstViewItem.SubItems.Add(LstViewSubItem2)
 
             Dim LstViewSubItem3 As New ListViewItem.ListViewSubItem
-            LstViewSubItem3.Text = Format(fSum * aStats(i).BytesSum, "0.00")
-            LstViewSubItem3.Tag = fSum * aStats(i).BytesSum
+            LstViewSubItem3.Text = Format(PercentPerByte * aStats(i).BytesSum, "0.00")
+            LstViewSubItem3.Tag = PercentPerByte * aStats(i).BytesSum
             LstViewItem.SubItems.Add(LstViewSubItem3)
 
             LstViewItem.ImageIndex = 0

@@ -37,8 +37,8 @@ Public Class UsersStatsListControl
             BytesSum += Users(i).BytesSum
         Next
         ' Scales each user's bytes to a share of the total. For example, with a total of 400 bytes
-        ' K is 0.25, so a user with 100 bytes shows 25.00.
-        Dim K As Single = 100 / BytesSum
+        ' PercentPerByte is 0.25, so a user with 100 bytes shows 25.00.
+        Dim PercentPerByte As Single = 100 / BytesSum
         For i = 0 To Users.Count - 1
             Dim Item As New ListViewItem
             With Item
@@ -60,8 +60,8 @@ Public Class UsersStatsListControl
                 sub3.Tag = Users(i).BytesSum
                 .SubItems.Add(sub3)
                 Dim sub4 As New ListViewItem.ListViewSubItem
-                sub4.Text = Format(K * Users(i).BytesSum, "0.00")
-                sub4.Tag = (K * Users(i).BytesSum)
+                sub4.Text = Format(PercentPerByte * Users(i).BytesSum, "0.00")
+                sub4.Tag = PercentPerByte * Users(i).BytesSum
                 .SubItems.Add(sub4)
                 .ImageIndex = 0
             End With
@@ -92,7 +92,7 @@ Public Class UsersStatsListControl
         For i = 0 To Users.Count - 1
             BytesSum += Users(i).BytesSum
         Next
-        Dim K As Single = 100 / BytesSum
+        Dim PercentPerByte As Single = 100 / BytesSum
         For i = 0 To Users.Count - 1
             Dim Item As New ListViewItem
             With Item
@@ -111,8 +111,8 @@ Public Class UsersStatsListControl
                 sub3.Tag = Users(i).BytesSum
                 .SubItems.Add(sub3)
                 Dim sub4 As New ListViewItem.ListViewSubItem
-                sub4.Text = Format(K * Users(i).BytesSum, "0.00")
-                sub4.Tag = (K * Users(i).BytesSum)
+                sub4.Text = Format(PercentPerByte * Users(i).BytesSum, "0.00")
+                sub4.Tag = PercentPerByte * Users(i).BytesSum
                 .SubItems.Add(sub4)
                 .ImageIndex = 0
             End With

@@ -18,12 +18,12 @@ Public Class frmReportSites
         Next
         ' The total converts to a percent factor once. With a total of 1000 bytes, a site with 250
         ' shows 25.00.
-        Dim x As Single = 100.0 / Sum_Size
+        Dim PercentPerByte As Single = 100.0 / Sum_Size
         For t = 0 To lst.Count - 1
             lst(t).BytesRcvdString = Bytes(lst(t).BytesRcvd)
             lst(t).BytesSentString = Bytes(lst(t).BytesSent)
             lst(t).BytesSumString = Bytes(lst(t).BytesSum)
-            lst(t).PercentString = Format(x * lst(t).BytesSum, "0.00")
+            lst(t).PercentString = Format(PercentPerByte * lst(t).BytesSum, "0.00")
         Next
         SitesStatsBindingSource.DataSource = lst
 

@@ -18,16 +18,16 @@ Public Class frmReportUsers
         For i As Integer = 0 To lst.Count - 1
             BytesSum += lst(i).BytesSum
         Next
-        Dim r1 As Single
-        ' Percent per byte: with 2,000,000 bytes in total, r1 is 0.00005, so a user with 500,000
-        ' bytes shows 25.00.
-        r1 = 100 / BytesSum
+        Dim PercentPerByte As Single
+        ' With 2,000,000 bytes in total, PercentPerByte is 0.00005, so a user with 500,000 bytes
+        ' shows 25.00.
+        PercentPerByte = 100 / BytesSum
 
         For i As Integer = 0 To lst.Count - 1
             lst(i).BytesRcvdString = Bytes(lst(i).BytesRcvd)
             lst(i).BytesSentString = Bytes(lst(i).BytesSent)
             lst(i).BytesSumString = Bytes(lst(i).BytesSum)
-            lst(i).PercentString = Format(r1 * lst(i).BytesSum, "0.00")
+            lst(i).PercentString = Format(PercentPerByte * lst(i).BytesSum, "0.00")
         Next
 
         UsersStatsBindingSource.DataSource = lst
