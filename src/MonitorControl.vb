@@ -46,14 +46,14 @@ Public Class MonitorControl
     ''' or a newer run has started, and every row it adds goes through AddItems.
     ''' </summary>
     Private Sub StartLog2()
-        Dim fpc As New FPCLib.FPC, filter As New FPCLib.FPCFilterExpressions, arr As FPCLib.FPCArray, isamine As Boolean, log As FPCLib.FPCLogContent
+        Dim fpc As New FPCLib.FPC, filter As New FPCLib.FPCFilterExpressions, arr As FPCLib.FPCArray, connected As Boolean, log As FPCLib.FPCLogContent
         Try
             Dim u As New Options, o As New Options.Opts
             o = u.Read
 
             ' An empty server name uses the array that contains this machine. Any other name
             ' connects to that server, and only that case disconnects at the end.
-            If o.ISAServer = "" Then isamine = False : arr = fpc.GetContainingArray() Else isamine = True : arr = fpc.Arrays.Connect(o.ISAServer, "", "", "")
+            If o.ISAServer = "" Then connected = False : arr = fpc.GetContainingArray() Else connected = True : arr = fpc.Arrays.Connect(o.ISAServer, "", "", "")
 
             filter.FilterType = FPCLib.FpcFilterType.FPC_FILTER_TYPE_NONE
             ' Cleared before the loop so that an earlier stop does not end this run at once.
@@ -68,11 +68,10 @@ Public Class MonitorControl
 
             ' Entries are read from index 1 onward. The index advances only when an entry comes
             ' back, so a slot not yet filled is asked for again until its entry arrives.
-            Dim nummer As Integer = 1
+            Dim index As Integer = 1
             While Not bStop AndAlso tLog Is Threading.Thread.CurrentThread
-                Dim l As FPCLib.FPCLogEntry = Nothing
-                l = log.Item(nummer)
-                If Not IsNothing(l) Then nummer += 1
+                Dim l As FPCLib.FPCLogEntry = log.Item(index)
+                If Not IsNothing(l) Then index += 1
                 ' An entry that came while this run was stopped or replaced is not listed.
                 If Not IsNothing(l) AndAlso Not bStop AndAlso tLog Is Threading.Thread.CurrentThread Then
                     ' Entries whose URL is "-" are never listed.
@@ -98,7 +97,7 @@ Public Class MonitorControl
             ' skips both.
             log.EndQuery()
 
-            If isamine Then fpc.Arrays.Disconnect(arr)
+            If connected Then fpc.Arrays.Disconnect(arr)
         Catch ex As Exception
             Messages.ErrorMessage(My.Application.Info.Title, ex.Message, ex.ToString)
             ' Resets the Start and Stop buttons, on the UI thread, so that Start can be pressed
