@@ -77,7 +77,7 @@ Public Class HostsTabControl
             SiteName, txtUsersLike.Text, numUsersTop.Value, cmbUsersField.SelectedIndex)
     End Sub
 
-    Private Sub SitesTabControl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub HostsTabControl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Start defaults to midnight on the first of the current month; the end picker keeps its
         ' default.
         DateTimePicker1.Value = New DateTime(Now.Year, Now.Month, 1, 0, 0, 0)
