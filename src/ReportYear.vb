@@ -13,7 +13,6 @@ Public Class ReportYear
 	Private _BytesSum As Long
 
 	Public Sub New()
-		MyBase.New()
 	End Sub
 
 	''' <summary>
@@ -21,7 +20,6 @@ Public Class ReportYear
 	''' stored as given, not computed from the other two.
 	''' </summary>
 	Public Sub New(MonthName As String, BytesRcvd As Long, BytesSent As Long, BytesSum As Long)
-		MyBase.New()
 		Me._MonthName = MonthName
 		Me._BytesRcvd = BytesRcvd
 		Me._BytesSent = BytesSent
