@@ -29,7 +29,7 @@ Public Class MonitorControl
     End Sub
     Private Sub StartLog()
         Button1.Enabled = False : Button2.Enabled = True : GroupBox2.Enabled = False
-        Dim t As Threading.Thread = New Threading.Thread(AddressOf StartLog2)
+        Dim t As Threading.Thread = New Threading.Thread(AddressOf PollLog)
         t.Name = "t" & Now.Ticks.ToString
         tLog = t
         ' The filters are read here, on the UI thread, for the run to use.
@@ -45,7 +45,7 @@ Public Class MonitorControl
     ''' Runs on the worker thread started by StartLog. It polls the online log until bStop is set
     ''' or a newer run has started, and every row it adds goes through AddItems.
     ''' </summary>
-    Private Sub StartLog2()
+    Private Sub PollLog()
         Dim fpc As New FPCLib.FPC, filter As New FPCLib.FPCFilterExpressions, arr As FPCLib.FPCArray, connected As Boolean, log As FPCLib.FPCLogContent
         Try
             Dim u As New Options, o As New Options.Opts
