@@ -55,12 +55,12 @@ Public Class MonitorControl
             ' connects to that server, and only that case disconnects at the end.
             If o.ISAServer = "" Then connected = False : arr = fpc.GetContainingArray() Else connected = True : arr = fpc.Arrays.Connect(o.ISAServer, "", "", "")
 
-            filter.FilterType = FPCLib.FpcFilterType.FPC_FILTER_TYPE_NONE
+            filter.FilterType = FPCLib.FpcFilterType.fpcNoFilterType
             ' Cleared before the loop so that an earlier stop does not end this run at once.
             bStop = False
             ' An empty box adds no user condition, so all users are shown.
-            If sUsersLike <> "" Then filter.AddStringFilter(FPCLib.FpcFilterCriteria.C_USER_NAME, FPCLib.FpcFilterCondition.FPC_OP_LIKE, sUsersLike)
-            If sHostLike <> "" Then filter.AddStringFilter(FPCLib.FpcFilterCriteria.C_DEST_HOST, FPCLib.FpcFilterCondition.FPC_OP_LIKE, sHostLike)
+            If sUsersLike <> "" Then filter.AddStringFilter(FPCLib.FpcFilterCriteria.fpcFilterByClientUserName, FPCLib.FpcFilterCondition.fpcContains, sUsersLike)
+            If sHostLike <> "" Then filter.AddStringFilter(FPCLib.FpcFilterCriteria.fpcFilterByDestHost, FPCLib.FpcFilterCondition.fpcContains, sHostLike)
 
 
             log = arr.LogViewer.LogContentOnline

@@ -5,16 +5,16 @@ Imports System.Text.RegularExpressions
 Namespace FPCLib
 
     Public Enum FpcFilterType
-        FPC_FILTER_TYPE_NONE = 0
+        fpcNoFilterType = 0
     End Enum
 
     Public Enum FpcFilterCriteria
-        C_USER_NAME = 0
-        C_DEST_HOST = 1
+        fpcFilterByClientUserName = 0
+        fpcFilterByDestHost = 1
     End Enum
 
     Public Enum FpcFilterCondition
-        FPC_OP_LIKE = 0
+        fpcContains = 0
     End Enum
 
     Public Class FPCLogViewer
@@ -46,7 +46,7 @@ Namespace FPCLib
         End Property
 
         ''' <summary>
-        ''' FPC_OP_LIKE: the name matches when it contains the text, where % stands for any run of
+        ''' fpcContains: the name matches when it contains the text, where % stands for any run of
         ''' characters and _ for one character; case-insensitive.
         ''' </summary>
         Public Sub AddStringFilter(ByVal Criteria As FpcFilterCriteria, ByVal Condition As FpcFilterCondition, ByVal Value As String)
@@ -113,7 +113,7 @@ Namespace FPCLib
 
         Private Function Matches(ByVal User As String, ByVal Host As String) As Boolean
             For i As Integer = 0 To _Filter.Criteria.Count - 1
-                Dim text As String = If(_Filter.Criteria(i) = FpcFilterCriteria.C_USER_NAME, User, Host)
+                Dim text As String = If(_Filter.Criteria(i) = FpcFilterCriteria.fpcFilterByClientUserName, User, Host)
                 If Not _Filter.Patterns(i).IsMatch(text) Then Return False
             Next
             Return True
