@@ -28,7 +28,7 @@ Public Class ChartItemControl
             Return Label1.Width
         End Get
         Set(ByVal value As Integer)
-            Label1.Width = Value
+            Label1.Width = value
         End Set
     End Property
 
