@@ -124,12 +124,12 @@ Public Class Stats
             sqlConnection.Open()
             Dim dr As SqlDataReader = sqlCommand.ExecuteReader
             While dr.Read
-                Dim us As New SitesStats
-                us.DestHost = CStr(dr.Item(0))
-                us.BytesRecvd = CLng(dr.Item(1))
-                us.BytesSent = CLng(dr.Item(2))
-                us.BytesSum = CLng(dr.Item(3))
-                Result.Add(us)
+                Dim ss As New SitesStats
+                ss.DestHost = CStr(dr.Item(0))
+                ss.BytesRecvd = CLng(dr.Item(1))
+                ss.BytesSent = CLng(dr.Item(2))
+                ss.BytesSum = CLng(dr.Item(3))
+                Result.Add(ss)
             End While
             dr.Close()
         End Using
@@ -153,12 +153,12 @@ Public Class Stats
             sqlConnection.Open()
             Dim dr As SqlDataReader = sqlCommand.ExecuteReader
             While dr.Read
-                Dim us As New SitesStats
-                us.DestHost = CStr(dr.Item(0))
-                us.BytesRecvd = CLng(dr.Item(1))
-                us.BytesSent = CLng(dr.Item(2))
-                us.BytesSum = CLng(dr.Item(3))
-                Result.Add(us)
+                Dim ss As New SitesStats
+                ss.DestHost = CStr(dr.Item(0))
+                ss.BytesRecvd = CLng(dr.Item(1))
+                ss.BytesSent = CLng(dr.Item(2))
+                ss.BytesSum = CLng(dr.Item(3))
+                Result.Add(ss)
             End While
             dr.Close()
         End Using

@@ -121,12 +121,12 @@ Public Class Stats2
             sqlConnection.Open()
             Dim dr As SqlDataReader = sqlCommand.ExecuteReader
             While dr.Read
-                Dim us As New SitesStats
-                us.ClientUserName = CStr(dr.Item(0))
-                us.DestHost = CStr(dr.Item(1))
-                us.BytesRecvd = CLng(dr.Item(2))
-                us.BytesSent = CLng(dr.Item(3))
-                Result.Add(us)
+                Dim ss As New SitesStats
+                ss.ClientUserName = CStr(dr.Item(0))
+                ss.DestHost = CStr(dr.Item(1))
+                ss.BytesRecvd = CLng(dr.Item(2))
+                ss.BytesSent = CLng(dr.Item(3))
+                Result.Add(ss)
             End While
             dr.Close()
         End Using
