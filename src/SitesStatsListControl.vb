@@ -12,10 +12,10 @@ Public Class SitesStatsListControl
     End Sub
 
     Public Sub View(ByVal datFrom As Date, _
-                            ByVal datTo As Date, _
-                            ByVal HostsLike As String, _
-                            ByVal Top As Integer, _
-                            ByVal Field As Integer)
+                    ByVal datTo As Date, _
+                    ByVal HostsLike As String, _
+                    ByVal Top As Integer, _
+                    ByVal Field As Integer)
 
         Me.btnOpen.Enabled = False
         Me.btnLock.Enabled = False
@@ -97,11 +97,11 @@ Public Class SitesStatsListControl
     ''' is remembered for printing.
     ''' </summary>
     Public Sub View(ByVal datFrom As Date, _
-                            ByVal datTo As Date, _
-                            ByVal ClientName As String, _
-                            ByVal HostsLike As String, _
-                            ByVal Top As Integer, _
-                            ByVal Field As Integer)
+                    ByVal datTo As Date, _
+                    ByVal ClientName As String, _
+                    ByVal HostsLike As String, _
+                    ByVal Top As Integer, _
+                    ByVal Field As Integer)
 
         Me.btnOpen.Enabled = False
         Me.btnLock.Enabled = False
